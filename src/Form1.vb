@@ -53,7 +53,6 @@ Public Class Form1
 
     Private Sub dload(ByVal msg As Object)
         Dim saa As String
-        Dim i As String
         Try
             ListView1.Left = Me.Width - ListView1.Width - 20
             ListBox2.Left = Me.Width - ListView1.Width - 20
@@ -83,20 +82,13 @@ Public Class Form1
                 ListView1.Visible = False
                 ListBox2.Visible = False
             End If
-            ' With a password the file is decrypted. Without one it is read with the Input
-            ' statement, and each field is joined with a carriage return.
+            ' With a password the file is decrypted. Without one it is plain text, read whole by
+            ' yomitori.
             If LoginForm1.PasswordTextBox.Text <> "" Then
                 saa = My.Computer.FileSystem.ReadAllText(fpath + select_date())
                 TextBox1.Text = DecryptString(saa, LoginForm1.PasswordTextBox.Text)
             Else
-                FileOpen(1, fpath + select_date(), OpenMode.Input)
-                TextBox1.Text = ""
-                While Not (EOF(1))
-                    i = ""
-                    Input(1, i)
-                    TextBox1.Text = TextBox1.Text + i & Chr(13)
-                End While
-                FileClose(1)
+                TextBox1.Text = yomitori(fpath + select_date())
             End If
         Catch ex As Exception
             TextBox1.Text = ""
@@ -129,9 +121,16 @@ Public Class Form1
     End Function
 
     Private Sub dsave() '本文が更新されている場合に備える
-        ' Overwrites the day's file, always encrypting with the current password. Runs on
-        ' deactivation, on exit, from the save button, and when TextBox1 loses focus.
-        My.Computer.FileSystem.WriteAllText(fpath + select_date(), EncryptString(TextBox1.Text, LoginForm1.PasswordTextBox.Text), False)
+        ' Overwrites the day's file, encrypted with the current password, or as plain text in
+        ' the encoding yomitori reads when the password is empty. Runs on deactivation, on exit,
+        ' from the save button, and when TextBox1 loses focus.
+        If LoginForm1.PasswordTextBox.Text <> "" Then
+            My.Computer.FileSystem.WriteAllText(fpath + select_date(), EncryptString(TextBox1.Text, LoginForm1.PasswordTextBox.Text), False)
+        Else
+            FileOpen(1, fpath + select_date(), OpenMode.Output)
+            Print(1, TextBox1.Text)
+            FileClose(1)
+        End If
     End Sub
 
     Private Function select_date() As String 'MonthCalendarで指定されている月と日を返す
@@ -209,7 +208,7 @@ Public Class Form1
         ' The day list is rebuilt only when the month or year changes, and it must be rebuilt
         ' before init selects the day.
         If e.Start.Month <> pmonth Or e.Start.Year <> pyear Then
-            listbox_init(e.Start, ListBox1.SelectedIndex)
+            listbox_init(e.Start, e.Start.Day - 1)
         End If
         If e.Start.Day <> pday Or e.Start.Month <> pmonth Or e.Start.Year <> pyear Then
             init(e.Start)
@@ -271,14 +270,14 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         DateTime.TryParse(Format(MonthCalendar1.SelectionStart.Month, "00") & "/" & _
-                          Format(MonthCalendar1.SelectionStart.Day, "00") & "/" & _
+                          Format(Math.Min(MonthCalendar1.SelectionStart.Day, maxday(MonthCalendar1.SelectionStart.Year + 1, MonthCalendar1.SelectionStart.Month)), "00") & "/" & _
                           Format(MonthCalendar1.SelectionStart.Year + 1, "0000"), MonthCalendar1.SelectionStart)
         MonthCalendar1.SelectionEnd = MonthCalendar1.SelectionStart
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         DateTime.TryParse(Format(MonthCalendar1.SelectionStart.Month, "00") & "/" & _
-                          Format(MonthCalendar1.SelectionStart.Day, "00") & "/" & _
+                          Format(Math.Min(MonthCalendar1.SelectionStart.Day, maxday(MonthCalendar1.SelectionStart.Year - 1, MonthCalendar1.SelectionStart.Month)), "00") & "/" & _
                           Format(MonthCalendar1.SelectionStart.Year - 1, "0000"), MonthCalendar1.SelectionStart)
         MonthCalendar1.SelectionEnd = MonthCalendar1.SelectionStart
     End Sub
@@ -412,7 +411,6 @@ Public Class Form1
             ' and delete look files up by ListView index.
             ListView1.Items.Add(trim_fname(jpgFiles(i)), i)
             img.Dispose()
-            tmb.Dispose()
         Next
 
         If jpgFiles.Length = 0 Then
@@ -591,6 +589,8 @@ Public Class Form1
 
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        ' A text that the entry does not hold would never be found: leave the selection as it is.
+        If InStr(TextBox1.Text, search.TextBox1.Text) = 0 Then Exit Sub
         Do
             ' InStr is 1-based and search.ic holds the last match position, so the search resumes
             ' one character after it.
