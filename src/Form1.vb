@@ -54,6 +54,9 @@ Public Class Form1
     Private Sub dload(ByVal msg As Object)
         Dim saa As String
         Try
+            ' An entry that exists stays read-only until it is read, so that after a failure, e.g.
+            ' under a wrong password, dsave doesn't write the empty text over it.
+            TextBox1.ReadOnly = My.Computer.FileSystem.FileExists(fpath + select_date())
             ListView1.Left = Me.Width - ListView1.Width - 20
             ListBox2.Left = Me.Width - ListView1.Width - 20
             ' pload and pdfload also refill ListView1 and ListBox2. VB's And evaluates both sides,
@@ -90,6 +93,7 @@ Public Class Form1
             Else
                 TextBox1.Text = yomitori(fpath + select_date())
             End If
+            TextBox1.ReadOnly = False
         Catch ex As Exception
             TextBox1.Text = ""
         End Try
@@ -123,7 +127,9 @@ Public Class Form1
     Private Sub dsave() '本文が更新されている場合に備える
         ' Overwrites the day's file, encrypted with the current password, or as plain text in
         ' the encoding yomitori reads when the password is empty. Runs on deactivation, on exit,
-        ' from the save button, and when TextBox1 loses focus.
+        ' from the save button, and when TextBox1 loses focus. An entry that dload couldn't read
+        ' is left as it is.
+        If TextBox1.ReadOnly Then Exit Sub
         If LoginForm1.PasswordTextBox.Text <> "" Then
             My.Computer.FileSystem.WriteAllText(fpath + select_date(), EncryptString(TextBox1.Text, LoginForm1.PasswordTextBox.Text), False)
         Else
@@ -262,8 +268,12 @@ Public Class Form1
     End Sub
 
     Private Sub データフォルダ設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles データフォルダ設定ToolStripMenuItem.Click
-        FolderBrowserDialog1.ShowDialog()
-        fpath = InputBox("データフォルダを確認してください", "データフォルダ確認", FolderBrowserDialog1.SelectedPath & "\")
+        Dim fp As String
+        ' Cancel in the dialog or the box keeps the folder as it is.
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        fp = InputBox("データフォルダを確認してください", "データフォルダ確認", FolderBrowserDialog1.SelectedPath & "\")
+        If fp = "" Then Exit Sub
+        fpath = fp
         ' Written to the current directory, which is where Form1_Load looks for it.
         My.Computer.FileSystem.WriteAllText("env.dat", fpath, False)
     End Sub
@@ -369,7 +379,7 @@ Public Class Form1
         ' 画面に表示するサムネイル画像を生成する
         Dim thumbnail_buf As New Bitmap(w, h)
         Dim g As Graphics = Graphics.FromImage(thumbnail_buf)
-        g.FillRectangle(New SolidBrush(Color.White), _
+        g.FillRectangle(Brushes.White, _
                         0, 0, w, h)
         Dim ratioHorizontal, ratioVertical, ratio As Double
         ratioHorizontal = w / image.Width
@@ -465,21 +475,28 @@ Public Class Form1
                         Try
                             errorr = False
                             ' Str puts a leading space before non-negative numbers, so copies are
-                            ' named like the prefix plus " 0.jpg" and " 1.jpg". A failed copy, for
-                            ' example because the name exists, bumps errcounter and retries the
-                            ' same file under the next number. The offset carries over to later
-                            ' files.
+                            ' named like the prefix plus " 0.jpg" and " 1.jpg". A failed copy bumps
+                            ' errcounter. When the name exists, the same file is retried under the
+                            ' next number; any other failure is shown and the file skipped. The
+                            ' offset carries over to later files.
                             My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileNames(j), fpath & select_date_dir() & Str(j + errcounter) & ".jpg")
 
                         Catch ex As Exception
+                            errorr = My.Computer.FileSystem.FileExists(fpath & select_date_dir() & Str(j + errcounter) & ".jpg")
+                            If Not errorr Then MsgBox(ex.Message)
                             errcounter += 1
-                            errorr = True
                         End Try
                     Loop While errorr
                 Next
             ElseIf OpenFileDialog1.FileNames.Length = 1 Then
-                fn = InputBox("画像ファイル名をつけてください", "JPGファイル", trim_fname(OpenFileDialog1.FileNames(0)))
-                My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileNames(0), fpath + select_date_dir() & fn & ".jpg")
+                ' ".jpg" is added to the name, so the name proposed is the file's without it.
+                fn = InputBox("画像ファイル名をつけてください", "JPGファイル", System.IO.Path.GetFileNameWithoutExtension(OpenFileDialog1.FileNames(0)))
+                Try
+                    My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileNames(0), fpath + select_date_dir() & fn & ".jpg")
+                Catch ex As Exception
+                    ' A name that the day already has is not overwritten.
+                    MsgBox(ex.Message)
+                End Try
             End If
             listbox_init(MonthCalendar1.SelectionRange.Start, ListBox1.SelectedIndex)
             ' Remembers the folder of the first chosen file as the next starting folder. trim_path
@@ -517,10 +534,11 @@ Public Class Form1
             If OpenFileDialog2.FileNames.Length > 1 Then
                 For j As Integer = 0 To OpenFileDialog2.FileNames.Length - 1
                     Try
-                        ' A failed copy is not retried. ercnt only shifts the numbers of later
-                        ' files.
+                        ' A failed copy is shown and not retried. ercnt only shifts the numbers
+                        ' of later files.
                         My.Computer.FileSystem.CopyFile(OpenFileDialog2.FileNames(j), fpath & select_date_dir() & Str(j + ercnt) & "." & ext)
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                         ercnt = ercnt + 1
                     End Try
                 Next
@@ -528,7 +546,11 @@ Public Class Form1
                 fn = InputBox("ファイル名をつけてください", "その他ファイル", trim_fname(OpenFileDialog2.FileNames(0)))
                 ' No extension is added here, so the name must end in "." & ext for pdfload and
                 ' fexist to list it.
-                My.Computer.FileSystem.CopyFile(OpenFileDialog2.FileNames(0), fpath & select_date_dir() & fn)
+                Try
+                    My.Computer.FileSystem.CopyFile(OpenFileDialog2.FileNames(0), fpath & select_date_dir() & fn)
+                Catch ex As Exception
+                    MsgBox(ex.Message)
+                End Try
             End If
             listbox_init(MonthCalendar1.SelectionRange.Start, ListBox1.SelectedIndex)
             My.Computer.FileSystem.WriteAllText(fpath & "\pdfpath.dat", trim_path(OpenFileDialog2.FileNames(0)) & "\", False)
@@ -537,6 +559,8 @@ Public Class Form1
     End Sub
 
     Private Sub ListBox2_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.DoubleClick
+        ' A double-click below the files, with none selected, opens nothing.
+        If ListBox2.SelectedIndex < 0 Then Exit Sub
         Shell("explorer.exe """ & pdfFiles(ListBox2.SelectedIndex) & """", AppWinStyle.NormalFocus)
     End Sub
 
@@ -624,13 +648,17 @@ Public Class Form1
 
 
     Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+        Dim saa As String
         TextBox1.Height = Me.Height - 70
         If Not (ListView1.Visible) And Not (ListBox2.Visible) Then
             TextBox1.Width = Me.Width - 310
         Else
             TextBox1.Width = Me.Width - 560
-            ' Re-lays out the attachment panels for the new size.
+            ' Re-lays out the attachment panels for the new size. dload reads the entry back from
+            ' its file, so the text typed since the last save is put back.
+            saa = TextBox1.Text
             dload("")
+            TextBox1.Text = saa
         End If
     End Sub
 

@@ -98,7 +98,7 @@ Module ango
             Next
             LoginForm1.PasswordTextBox.Text = pw2
         Catch ex As Exception
-            If kcnt <> 0 Then MsgBox(ex.Message & " " & Str(kcnt))
+            MsgBox(ex.Message & " " & Str(kcnt))
         End Try
 
     End Sub

@@ -33,6 +33,25 @@ Public Class DiaryTests
         Return dir
     End Function
 
+    ' Closes each modal window, such as a message box, that body opens, and counts them.
+    Private Shared Function DialogsClosedDuring(ByVal body As Action) As Integer
+        Dim count As Integer = 0
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        If f.Modal Then
+                                            count += 1
+                                            f.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        body()
+        closer.Dispose()
+        Return count
+    End Function
+
     Private Shared Sub MoveTo(ByVal d As DateTime)
         Form1.MonthCalendar1.SelectionStart = d
     End Sub
@@ -80,6 +99,8 @@ Public Class DiaryTests
                         Form1.Button3.PerformClick()
                         Assert.Equal("", Form1.TextBox1.Text)
                         Assert.Equal("10(火) ", Form1.ListBox1.Items(9).ToString())
+                        Form1.Button6.PerformClick()
+                        Assert.Equal("first line, more" & vbCrLf & "second", DecryptString(File.ReadAllText(DayFile(dir, day)), "pw"))
                     End Sub)
     End Sub
 
@@ -127,6 +148,21 @@ Public Class DiaryTests
                         Assert.ThrowsAny(Of Exception)(Function() DecryptString(File.ReadAllText(nested), "old"))
                         Assert.Equal("new", LoginForm1.PasswordTextBox.Text)
                         Assert.False(PWset.Visible)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PasswordChangeFromAWrongPasswordIsReportedAndConvertsNothing()
+        OnNewThread(Sub()
+                        Dim dir As String = LogIn("wrong")
+                        Dim stored As String = EncryptString("kept", "right")
+                        File.WriteAllText(DayFile(dir, New DateTime(2026, 1, 1)), stored)
+                        MoveTo(New DateTime(2026, 1, 1))
+                        Form1.パスワード設定ToolStripMenuItem.PerformClick()
+                        PWset.TextBox1.Text = "new"
+                        Assert.Equal(1, DialogsClosedDuring(Sub() PWset.Button1.PerformClick()))
+                        Assert.Equal(stored, File.ReadAllText(DayFile(dir, New DateTime(2026, 1, 1))))
+                        Assert.Equal("wrong", LoginForm1.PasswordTextBox.Text)
                     End Sub)
     End Sub
 
@@ -195,6 +231,8 @@ Public Class DiaryTests
                         Assert.Contains("【写他】", Form1.ListBox1.Items(1).ToString())
                         Assert.Equal(200, Form1.ImageList1.Images(0).Width)
                         Assert.Equal("260402b.pdf", Form1.ListBox2.Items(0))
+                        ' A double-click on the list with no file selected opens nothing.
+                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form1.ListBox2, {EventArgs.Empty})
                         Form1.ListView1.Items(0).Selected = True
                         Form1.ToolStripMenuItem1.PerformClick()
                         Assert.Contains("【他】", Form1.ListBox1.Items(1).ToString())
@@ -208,9 +246,13 @@ Public Class DiaryTests
     <Fact>
     Public Sub TextBoxFollowsTheWindowSize()
         OnNewThread(Sub()
-                        LogIn("pw")
+                        Dim dir As String = LogIn("pw")
+                        File.WriteAllText(Path.Combine(dir, "260402b.pdf"), "%PDF")
+                        MoveTo(New DateTime(2026, 4, 2))
+                        Form1.TextBox1.Text = "typed, not yet saved"
                         Form1.Height += 100
                         Assert.Equal(Form1.Height - 70, Form1.TextBox1.Height)
+                        Assert.Equal("typed, not yet saved", Form1.TextBox1.Text)
                     End Sub)
     End Sub
 
