@@ -507,20 +507,16 @@ Public Class Form1
     End Sub
 
     Public Function trim_fname(ByVal fn As String) As String
-        Dim fnl As String
         Dim fi As System.IO.FileInfo
         fi = My.Computer.FileSystem.GetFileInfo(fn)
-        fnl = fi.DirectoryName
         ' Returns the name with extension and without the folder.
         trim_fname = fi.Name
     End Function
 
     Public Function trim_path(ByVal fn As String) As String
-        Dim fnl As String
         Dim fi As System.IO.FileInfo
 
         fi = My.Computer.FileSystem.GetFileInfo(fn)
-        fnl = fi.DirectoryName
         trim_path = fi.DirectoryName
     End Function
 

@@ -28,7 +28,6 @@ Module ango
 
     '文字列を復号化
     Public Function DecryptString(ByVal str As String, ByVal key As String) As String
-        Dim decBytes() As Byte
         Dim desProvider As New System.Security.Cryptography.DESCryptoServiceProvider
 
         'キーはBase64では不正な文字を含む可能性があるので変換
@@ -66,7 +65,7 @@ Module ango
             Dim j As Integer
             Dim pos As Integer = 0
             For j = 0 To bytes.Length - 1
-                newBytes(pos) = CType(newBytes(pos) Xor bytes(j), Byte)
+                newBytes(pos) = newBytes(pos) Xor bytes(j)
                 pos += 1
                 If pos >= newBytes.Length Then pos = 0
             Next j
