@@ -52,7 +52,6 @@ Public Class Form1
     End Sub
 
     Private Sub dload(ByVal msg As Object)
-        Dim saa As String
         Try
             ' An entry that exists stays read-only until it is read, so that after a failure, e.g.
             ' under a wrong password, dsave doesn't write the empty text over it.
@@ -88,8 +87,7 @@ Public Class Form1
             ' With a password the file is decrypted. Without one it is plain text, read whole by
             ' yomitori.
             If LoginForm1.PasswordTextBox.Text <> "" Then
-                saa = My.Computer.FileSystem.ReadAllText(fpath + select_date())
-                TextBox1.Text = DecryptString(saa, LoginForm1.PasswordTextBox.Text)
+                TextBox1.Text = DecryptString(My.Computer.FileSystem.ReadAllText(fpath + select_date()), LoginForm1.PasswordTextBox.Text)
             Else
                 TextBox1.Text = yomitori(fpath + select_date())
             End If
@@ -100,13 +98,11 @@ Public Class Form1
     End Sub
 
     Public Function title(ByVal sdate As Object) As String
-        Dim sa As String
         Try
-            sa = My.Computer.FileSystem.ReadAllText(fpath + sdate)
             ' The title is the first title_length characters of the decrypted entry, with CR and
             ' LF turned into spaces so it fits on one list line. Any failure, such as no file for
             ' the day or a wrong password, gives an empty title.
-            title = cut_ctstring(Microsoft.VisualBasic.Left(DecryptString(sa, LoginForm1.PasswordTextBox.Text), title_length))
+            title = cut_ctstring(Microsoft.VisualBasic.Left(DecryptString(My.Computer.FileSystem.ReadAllText(fpath + sdate), LoginForm1.PasswordTextBox.Text), title_length))
         Catch ex As Exception
             title = ""
         End Try
@@ -396,7 +392,7 @@ Public Class Form1
     Private Function pload() As Boolean
         Dim jpgWidth, jpgHeight As Integer
         jpgFiles = System.IO.Directory.GetFiles(fpath, select_date_dir() & "*" & ".jpg")
-        Dim img, tmb As Image
+        Dim img As Image
 
         jpgWidth = 200
         jpgHeight = 180
@@ -415,8 +411,7 @@ Public Class Form1
             ' Image.FromFile keeps the file locked until disposed, so it is disposed once the
             ' thumbnail is made. This lets the delete menu remove the file.
             img = Image.FromFile(jpgFiles(i))
-            tmb = createThumbnail(img, jpgWidth, jpgHeight)
-            ImageList1.Images.Add(tmb)
+            ImageList1.Images.Add(createThumbnail(img, jpgWidth, jpgHeight))
             ' Item index i, image index i and jpgFiles(i) must stay aligned, because double-click
             ' and delete look files up by ListView index.
             ListView1.Items.Add(trim_fname(jpgFiles(i)), i)
@@ -644,7 +639,7 @@ Public Class Form1
 
 
     Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
-        Dim saa As String
+        Dim typed As String
         TextBox1.Height = Me.Height - 70
         If Not (ListView1.Visible) And Not (ListBox2.Visible) Then
             TextBox1.Width = Me.Width - 310
@@ -652,9 +647,9 @@ Public Class Form1
             TextBox1.Width = Me.Width - 560
             ' Re-lays out the attachment panels for the new size. dload reads the entry back from
             ' its file, so the text typed since the last save is put back.
-            saa = TextBox1.Text
+            typed = TextBox1.Text
             dload("")
-            TextBox1.Text = saa
+            TextBox1.Text = typed
         End If
     End Sub
 
