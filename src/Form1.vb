@@ -620,14 +620,6 @@ Public Class Form1
         text_kosin()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
-
-    End Sub
-
-    Private Sub ToolStripTextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
-    End Sub
-
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         If TextBox1.CanUndo Then
             TextBox1.Undo()
