@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class DiaryTests
 
     ' Default form instances belong to the thread that first uses them, so each test runs on a
